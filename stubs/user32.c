@@ -1,7 +1,5 @@
 /* Stands in for Windows' user32, which Mono loads as libuser32.so beside the calling assembly.
    It keeps hotkey registrations as Windows does, so that the host can ask which window holds a key. */
-#include <stddef.h>
-
 #define MAX_HOTKEYS 64
 
 static struct { void *hwnd; int id, modifiers, vk, used; } keys[MAX_HOTKEYS];

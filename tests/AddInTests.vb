@@ -20,8 +20,9 @@ Public Class AddInTests
     Private Function PressWithID(ID As Integer) As frmInk
         Dim Hwnd As IntPtr
         Owner("Y", Hwnd)
-        Control.FromHandle(Hwnd).WindowTarget.OnMessage(Message.Create(Hwnd, frmInk.WM_HOTKEY, New IntPtr(ID), IntPtr.Zero))
-        Return CType(Control.FromHandle(Hwnd), frmInk)
+        Dim Ink As frmInk = CType(Control.FromHandle(Hwnd), frmInk)
+        Ink.WindowTarget.OnMessage(Message.Create(Hwnd, frmInk.WM_HOTKEY, New IntPtr(ID), IntPtr.Zero))
+        Return Ink
     End Function
 
     <Fact>

@@ -35,26 +35,30 @@ Public Class frmInk
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         If m.Msg = WM_HOTKEY Then
             ' WParam carries the ID given to RegisterHotKey.
-            Select Case m.WParam
-                Case 0
-                    ' Needs a running slide show of the active presentation.
-                    CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(255, 0, 0)
-                    CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
-                    ListBox1.Items.Add("Red")
-                Case 1
-                    CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(0, 255, 0)
-                     CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
-                    ListBox1.Items.Add("Green")
-                Case 2
-                    CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(0, 0, 255)
-                     CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
-                    ListBox1.Items.Add("Blue")
-                Case 3
-                    ' RGB packs colours as red + green*256 + blue*65536, so yellow is 65535.
-                    CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(255, 255, 0)
-                     CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
-                    ListBox1.Items.Add("Yellow")
-            End Select
+            Try
+                Select Case m.WParam
+                    Case 0
+                        ' Needs a running slide show of the active presentation.
+                        CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(255, 0, 0)
+                        CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
+                        ListBox1.Items.Add("Red")
+                    Case 1
+                        CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(0, 255, 0)
+                         CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
+                        ListBox1.Items.Add("Green")
+                    Case 2
+                        CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(0, 0, 255)
+                         CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
+                        ListBox1.Items.Add("Blue")
+                    Case 3
+                        ' RGB packs colours as red + green*256 + blue*65536, so yellow is 65535.
+                        CurPP.ActivePresentation.SlideShowWindow.View.PointerColor.RGB = RGB(255, 255, 0)
+                         CurPP.ActivePresentation.SlideShowWindow.View.PointerType = PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen
+                        ListBox1.Items.Add("Yellow")
+                End Select
+            Catch
+                ' No presentation is open or its slide show isn't running: the key changes nothing.
+            End Try
 
         End If
         ' Every message, hotkeys included, still reaches the default handler.

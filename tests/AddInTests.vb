@@ -48,6 +48,10 @@ Public Class AddInTests
             Assert.Equal(PowerPoint.PpSlideShowPointerType.ppSlideShowPointerPen, View.PointerType)
             Assert.Equal(65535, View.PointerColor.RGB)
             Assert.Equal({"Yellow"}, CType(Ink.Controls("ListBox1"), ListBox).Items.Cast(Of String)())
+            ' Once the slide show has ended, the key is ignored.
+            App.ActivePresentation.SlideShowWindow = Nothing
+            PressWithID(Owner("Y", Nothing))
+            Assert.Equal({"Yellow"}, CType(Ink.Controls("ListBox1"), ListBox).Items.Cast(Of String)())
         Finally
             AddIn.ThisAddIn_Shutdown()
         End Try
